@@ -61,12 +61,13 @@ Public Class DotNetBarcode
         hints(EncodeHintType.CHARACTER_SET) = "UTF-8"
         Dim code = Encoder.encode(data, ErrorCorrectionLevel.M, hints)
         Dim n = code.Matrix.Width
+        Dim centers = code.Version.AlignmentPatternCenters
         ' Four modules of quiet zone on each side.
         Dim m = side / (n + 8)
         For y = 0 To n - 1
             For x = 0 To n - 1
                 If code.Matrix(x, y) = 1 Then
-                    Using dark As New SolidBrush(ModuleColor(x, y, n, code.Version.AlignmentPatternCenters))
+                    Using dark As New SolidBrush(ModuleColor(x, y, n, centers))
                         g.FillRectangle(dark, left + (x + 4) * m, top + (y + 4) * m, m, m)
                     End Using
                 End If
