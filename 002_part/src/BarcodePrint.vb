@@ -9,10 +9,10 @@ Public Class BarcodePrint
     ''' </summary>
     Public Sub PrintPreview()
         Try
-            Dim PrintDoc As New PrintDocument2
-            Dim PPD As New PrintPreviewDialog()
-            PPD.Document = PrintDoc
-            PPD.ShowDialog()
+            Using PrintDoc As New PrintDocument2, PPD As New PrintPreviewDialog()
+                PPD.Document = PrintDoc
+                PPD.ShowDialog()
+            End Using
         Catch ex As Exception
             MessageBox.Show("プリントプレビュー中にエラーが発生しました - " & ex.Message)
         End Try
@@ -99,17 +99,17 @@ Public Class BarcodePrint
         bar.QRColorBigMark3 = Color.Green
         bar.QRColorSmallMark = Color.Pink
 
-        ' Worked example: x = 354 with size 200; then x = 549 with size 133.3, and x = 699 with
+        ' Worked example: x = 354 with size 200; then x = 564 with size 133.3, and x = 714 with
         ' size 88.9.
         bar.WriteBar(BarcodaData, QRLeft + NomalSize * 2.1, QRTop + NomalSize * 1.4, NomalSize * 2 / 1.5, NomalSize * 2 / 1.5, ev.Graphics)
 
         '通常サイズの２／３
         bar.BarColor = Color.Brown
-        bar.WriteBar(BarcodaData, QRLeft + NomalSize * 2.1 + NomalSize * 1.3, QRTop + NomalSize * 1.4, NomalSize * 2 / 1.5 / 1.5, NomalSize * 2 / 1.5 / 1.5, ev.Graphics)
+        bar.WriteBar(BarcodaData, QRLeft + NomalSize * 2.1 + NomalSize * 1.4, QRTop + NomalSize * 1.4, NomalSize * 2 / 1.5 / 1.5, NomalSize * 2 / 1.5 / 1.5, ev.Graphics)
 
         '通常サイズの２／３の２／３
         bar.BarColor = Color.Black
-        bar.WriteBar(BarcodaData, QRLeft + NomalSize * 2.1 + NomalSize * 1.3 + NomalSize * 1, QRTop + NomalSize * 1.4, NomalSize * 2 / 1.5 / 1.5 / 1.5, NomalSize * 2 / 1.5 / 1.5 / 1.5, ev.Graphics)
+        bar.WriteBar(BarcodaData, QRLeft + NomalSize * 2.1 + NomalSize * 1.4 + NomalSize * 1, QRTop + NomalSize * 1.4, NomalSize * 2 / 1.5 / 1.5 / 1.5, NomalSize * 2 / 1.5 / 1.5 / 1.5, ev.Graphics)
 
 
         '２Dバーコードが表示可能であり、大容量を保存しているので、チェックデジットなど意味がない。そのため、本機器では、QRコードを選択した時、チェックデジットを無効にしました。
