@@ -2,7 +2,7 @@ Public Class Form1
     Private bc1 As New DotNetBarcode
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        bc1.Type = CType(4, DotNetBarcode.Types)
+        bc1.Type = DotNetBarcode.Types.QR
         bc1.PrintCheckDigitChar = True
     End Sub
 
