@@ -234,13 +234,8 @@ Public Class BarcodePrint
             PD.AllowSelection = False
             PD.AllowSomePages = True
 
-            Dim button As DialogResult
-
-            button = PD.ShowDialog()
-
-
             'で、okだったらそのまま印刷、キャンセルだったらプリプレを表示 次の印刷の予約
-            If button = Windows.Forms.DialogResult.OK Then
+            If PD.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 PrintDoc.Print()
             Else
                 ' Cancelling still produces output, as a preview.
