@@ -4,7 +4,6 @@
 ''' </summary>
 Public Class DotNetBarcode
 
-    ' Form1 picks QR by its number, 4.
     Public Enum Types
         Code128A = 1
         Code128B
